@@ -131,6 +131,7 @@ Partial Class Form1
         Me.lstFolder.FullRowSelect = True
         Me.lstFolder.GridLines = True
         Me.lstFolder.Location = New System.Drawing.Point(0, 0)
+        Me.lstFolder.MultiSelect = False
         Me.lstFolder.Name = "lstFolder"
         Me.lstFolder.Size = New System.Drawing.Size(224, 351)
         Me.lstFolder.TabIndex = 4

@@ -16,9 +16,6 @@ Partial Public Class Form1
     Private i As Integer
     Private tDownload As System.Threading.Thread
     Private Sub Download()
-        Dim j As Integer
-        Dim sDate As Date
-        Dim lToDate As Date
         Dim hReq As System.Net.WebRequest
         Dim hReq1 As System.Net.WebRequest
         Dim HF As New HDDSERIAL.HDDSClass()
@@ -28,7 +25,6 @@ Partial Public Class Form1
         Dim hSR1 As StreamReader
         Dim regContent As String 'Get Registration Count
         Dim regContent1 As String 'Get Expiry
-        Dim WebUrl As String 'Get URLs for Registration / Expiry
 
         StatusBar1.Panels(0).Text = "Validating Registration.........."
 
@@ -94,14 +90,29 @@ Partial Public Class Form1
 
 
 
-        Dim pDate As String = ""
-
         Try
             UpdateData("test", 1)
         Catch ex As Exception
             MsgBox("Validation Success. Click OK to Continue", MsgBoxStyle.Information)
         End Try
 
+
+        DownloadSymbols()
+
+        btnStop.Visible = False
+        lstFolder.Enabled = True
+        ToolBar1.Enabled = True
+        StatusBar1.Panels(0).Text = "Download Complete"
+
+    End Sub
+
+    'Downloads each listed security's history and last traded quote into its Metastock files
+    Friend Sub DownloadSymbols()
+        Dim j As Integer
+        Dim sDate As Date
+        Dim lToDate As Date
+        Dim WebUrl As String 'Get URLs for Registration / Expiry
+        Dim pDate As String = ""
 
         For j = 0 To lstSymbols.Items.Count - 1
 
@@ -190,7 +201,7 @@ Partial Public Class Form1
                 Fld.CloseSecurity()                'Close symbol
                 Fld.CloseDirectory()               'Close directory
 
-                lstSymbols.Items(j).SubItems(3).Text = Format(nDate(1) & "/" & nDate(0) & "/" & nDate(2), "Short Date")
+                lstSymbols.Items(j).SubItems(3).Text = Format(DateSerial(nDate(2), nDate(0), nDate(1)), "Short Date")
                 lstSymbols.Items(j).SubItems(4).Text = "OK"
             Catch ex As Exception
                 lstSymbols.Items(j).SubItems(4).Text = "No Data / Upto Date"
@@ -198,11 +209,6 @@ Partial Public Class Form1
             End Try
 
         Next
-
-        btnStop.Visible = False
-        lstFolder.Enabled = True
-        ToolBar1.Enabled = True
-        StatusBar1.Panels(0).Text = "Download Complete"
 
     End Sub
 
