@@ -442,27 +442,7 @@ Partial Public Class Form1
 
 
     Public Sub OpenFolder()
-        Dim Reader As New MLReader
-        Dim lvi As ListViewItem
-
-        Try
-            lstSymbols.Items.Clear()
-            Reader.OpenDirectory(SelectedFolder)
-
-            Do Until Reader.iMaRecordsLeft <= 0
-                Reader.ReadMaster()
-                lvi = lstSymbols.Items.Add(Reader.sMaSecSymbol)
-                lvi.SubItems.Add(Reader.sMaSecName)
-                lvi.SubItems.Add(FormatDate(Reader.iMaFirstDate.ToString()))
-                lvi.SubItems.Add(FormatDate(Reader.iMaLastDate.ToString()))
-            Loop
-
-            Reader.CloseDirectory()
-        Catch ex As Exception
-        Finally
-
-        End Try
-
+        ListSecurities(lstSymbols)
     End Sub
 #End Region
 
