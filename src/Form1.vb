@@ -26,7 +26,7 @@ Partial Public Class Form1
         Dim regContent As String 'Get Registration Count
         Dim regContent1 As String 'Get Expiry
 
-        StatusBar1.Panels(0).Text = "Validating Registration.........."
+        Invoke(Sub() StatusBar1.Panels(0).Text = "Validating Registration..........")
 
         'REGISTRATION VALIDATION CODE
         hReq = System.Net.WebRequest.Create("http://www.quotes-downloader.example/reg.asp?key=" + regkey)
@@ -53,7 +53,7 @@ Partial Public Class Form1
             Dim FRM As New frmReg
             FRM.rKey = regkey
             FRM.rType = 0
-            FRM.ShowDialog(Me)
+            Invoke(Sub() FRM.ShowDialog(Me))
             Return
         Else
             rCodes = Split(regContent, ",")
@@ -65,44 +65,48 @@ Partial Public Class Form1
             Dim rMsg1 As String = rCodes1(0)
 
             If rMsg = "one" And rMsg1 = "one" Then
-                StatusBar1.Panels(3).Text = "TRIAL REGISTRATION TO " & regdate
+                Invoke(Sub() StatusBar1.Panels(3).Text = "TRIAL REGISTRATION TO " & regdate)
                 'Proceed with Download----------------------
             ElseIf rMsg = "two" And rMsg1 = "two" Then
-                StatusBar1.Panels(3).Text = "REGISTERED TO " & regdate
+                Invoke(Sub() StatusBar1.Panels(3).Text = "REGISTERED TO " & regdate)
                 'Proceed with Download--------------------
             ElseIf rMsg = "three" And rMsg1 = "three" Then
-                StatusBar1.Panels(3).Text = "Your Unique Serial Key " & regkey & " EXPIRED FOR " & regdate
+                Invoke(Sub() StatusBar1.Panels(3).Text = "Your Unique Serial Key " & regkey & " EXPIRED FOR " & regdate)
                 Dim FRM As New frmReg
                 FRM.rType = 1
                 FRM.rKey = regkey
-                FRM.ShowDialog(Me)
+                Invoke(Sub() FRM.ShowDialog(Me))
                 Return
             Else
-                MsgBox("UNKNOWN ERROR WHEN VALIDATING THE REGISTRATION. CONTACT THE PROGRAMMER" & vbCrLf & "info@quotes-downloader.example,support@quotes-downloader.example", MsgBoxStyle.Critical)
+                Invoke(Sub() MsgBox("UNKNOWN ERROR WHEN VALIDATING THE REGISTRATION. CONTACT THE PROGRAMMER" & vbCrLf & "info@quotes-downloader.example,support@quotes-downloader.example", MsgBoxStyle.Critical))
                 Return
             End If
         End If
 
-        StatusBar1.Panels(0).Text = "Begin Download....."
-        btnStop.Visible = True
-        lstFolder.Enabled = False
-        ToolBar1.Enabled = False
+        Invoke(Sub()
+                   StatusBar1.Panels(0).Text = "Begin Download....."
+                   btnStop.Visible = True
+                   lstFolder.Enabled = False
+                   ToolBar1.Enabled = False
+               End Sub)
 
 
 
         Try
             UpdateData("test", 1)
         Catch ex As Exception
-            MsgBox("Validation Success. Click OK to Continue", MsgBoxStyle.Information)
+            Invoke(Sub() MsgBox("Validation Success. Click OK to Continue", MsgBoxStyle.Information))
         End Try
 
 
         DownloadSymbols()
 
-        btnStop.Visible = False
-        lstFolder.Enabled = True
-        ToolBar1.Enabled = True
-        StatusBar1.Panels(0).Text = "Download Complete"
+        Invoke(Sub()
+                   btnStop.Visible = False
+                   lstFolder.Enabled = True
+                   ToolBar1.Enabled = True
+                   StatusBar1.Panels(0).Text = "Download Complete"
+               End Sub)
 
     End Sub
 
@@ -116,8 +120,10 @@ Partial Public Class Form1
 
         For j = 0 To lstSymbols.Items.Count - 1
 
-            StatusBar1.Panels(0).Text = "Downloading...(" & lstSymbols.Items(j).Text & ")"
-            lstSymbols.Items(j).SubItems(4).Text = "Downloading..."
+            Invoke(Sub()
+                       StatusBar1.Panels(0).Text = "Downloading...(" & lstSymbols.Items(j).Text & ")"
+                       lstSymbols.Items(j).SubItems(4).Text = "Downloading..."
+                   End Sub)
 
             sDate = lstSymbols.Items(j).SubItems(3).Text
             lToDate = Now.Date
@@ -146,7 +152,7 @@ Partial Public Class Form1
                 UpdateData(data, j)
 
             Catch ex As Exception
-                lstSymbols.Items(j).SubItems(4).Text = "No Data / Upto Date"
+                Invoke(Sub() lstSymbols.Items(j).SubItems(4).Text = "No Data / Upto Date")
             End Try
 
             'BID PRICE DOWNLOAD
@@ -158,7 +164,7 @@ Partial Public Class Form1
             'Delete last segment if already downloaded
             'and append the last traded quote
 
-            lstSymbols.Items(j).SubItems(4).Text = "Downloading Last Traded Quote"
+            Invoke(Sub() lstSymbols.Items(j).SubItems(4).Text = "Downloading Last Traded Quote")
 
             Try
 
@@ -201,10 +207,12 @@ Partial Public Class Form1
                 Fld.CloseSecurity()                'Close symbol
                 Fld.CloseDirectory()               'Close directory
 
-                lstSymbols.Items(j).SubItems(3).Text = Format(DateSerial(nDate(2), nDate(0), nDate(1)), "Short Date")
-                lstSymbols.Items(j).SubItems(4).Text = "OK"
+                Invoke(Sub()
+                           lstSymbols.Items(j).SubItems(3).Text = Format(DateSerial(nDate(2), nDate(0), nDate(1)), "Short Date")
+                           lstSymbols.Items(j).SubItems(4).Text = "OK"
+                       End Sub)
             Catch ex As Exception
-                lstSymbols.Items(j).SubItems(4).Text = "No Data / Upto Date"
+                Invoke(Sub() lstSymbols.Items(j).SubItems(4).Text = "No Data / Upto Date")
 
             End Try
 
@@ -233,8 +241,10 @@ Partial Public Class Form1
         Fld.CloseSecurity()                'Close symbol
         Fld.CloseDirectory()               'Close directory
 
-        lstSymbols.Items(cSymbols).SubItems(4).Text = "OK"
-        lstSymbols.Items(cSymbols).SubItems(3).Text = Format(CDate(QR(1).iDate), "Short Date")
+        Invoke(Sub()
+                   lstSymbols.Items(cSymbols).SubItems(4).Text = "OK"
+                   lstSymbols.Items(cSymbols).SubItems(3).Text = Format(CDate(QR(1).iDate), "Short Date")
+               End Sub)
 
 
     End Function
@@ -428,7 +438,8 @@ Partial Public Class Form1
             FileClose(1)
 
         Catch ex As Exception
-
+            FileClose(1)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub
@@ -459,6 +470,9 @@ Partial Public Class Form1
 #Region "Button Stop Button"
     Private Sub btnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStop.Click
         tDownload.Abort()
+        btnStop.Visible = False
+        lstFolder.Enabled = True
+        ToolBar1.Enabled = True
     End Sub
 #End Region
 

@@ -96,6 +96,8 @@ Public Class JobTests
         Dim a As String = NewFolder(New Dictionary(Of String, Integer()) From {{"ACME", {20261116, 20261117}}, {"BOLT", {20261120}}, {"ZZZ", {20261102}}})
         Dim f As Form1 = StartForm1(a)
         Dim reg As frmReg = Nothing
+        'Download runs on its own thread, which may reach the form only through Invoke
+        Control.CheckForIllegalCrossThreadCalls = True
 
         WithDialogs(Sub()
                         ClickTool(f, 3)
@@ -115,7 +117,21 @@ Public Class JobTests
         Assert.Equal({"Ready", "Ready", "Ready"}, f.lstSymbols.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems(4).Text))
         Assert.Equal({"ACME 20261116 20261117", "BOLT 20261120 20261120", "ZZZ 20261102 20261102"}, ReadFolder(a))
 
-        f.DownloadSymbols()
+        Dim err As Exception = Nothing
+        Dim worker As New Threading.Thread(Sub()
+                                               Try
+                                                   f.DownloadSymbols()
+                                               Catch ex As Exception
+                                                   err = ex
+                                               End Try
+                                           End Sub)
+        worker.Start()
+        Do While worker.IsAlive
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Control.CheckForIllegalCrossThreadCalls = False
+        Assert.Null(err)
 
         Assert.Equal({"OK", "OK", "No Data / Upto Date"}, f.lstSymbols.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems(4).Text))
         Assert.Equal(FormatDate("20261127"), f.lstSymbols.Items(0).SubItems(3).Text)
