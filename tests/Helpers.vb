@@ -77,6 +77,14 @@ Module Helpers
         Return messages
     End Function
 
+    'Keeps the form's messages running until the thread, which reaches the form through Invoke, ends
+    Sub WaitFor(ByVal t As Threading.Thread)
+        Do While t.IsAlive
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
     'Accepts the folder browser: it starts at SelectedFolder
     Sub AcceptFolder(ByVal frm As Form)
         frm.AcceptButton.PerformClick()

@@ -101,11 +101,7 @@ Public Class JobTests
 
         WithDialogs(Sub()
                         ClickTool(f, 3)
-                        Dim t As Threading.Thread = GetType(Form1).GetField("tDownload", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                        Do While t.IsAlive
-                            Application.DoEvents()
-                            Threading.Thread.Sleep(20)
-                        Loop
+                        WaitFor(GetType(Form1).GetField("tDownload", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
                     End Sub,
                     Sub(frm)
                         reg = frm
@@ -126,10 +122,7 @@ Public Class JobTests
                                                End Try
                                            End Sub)
         worker.Start()
-        Do While worker.IsAlive
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
+        WaitFor(worker)
         Control.CheckForIllegalCrossThreadCalls = False
         Assert.Null(err)
 
