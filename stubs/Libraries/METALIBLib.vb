@@ -1,6 +1,6 @@
 ' Stand-in for METALIBLib, the outside library that reads and writes Metastock data folders.
-' It works on real files (MASTER, EMASTER, F<n>.DAT with MBF values), laid out as shared/metastock.md
-' says; its members take and give dates as yyyymmdd Integers.
+' It works on real files (MASTER, EMASTER, F<n>.DAT with MBF values), laid out as the public Metastock format
+' has it; its members take and give dates as yyyymmdd Integers.
 Namespace METALIBLib
 
     Friend Class MetaSecurity
