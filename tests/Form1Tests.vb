@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-Public Class JobTests
+Public Class Form1Tests
 
     Private Shared Function Folder(ByVal sSymbol As String, ParamArray dates() As Integer) As String
         Return NewFolder(New Dictionary(Of String, Integer()) From {{sSymbol, dates}})
