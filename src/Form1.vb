@@ -292,9 +292,9 @@ Partial Public Class Form1
                     .StartDir = SelectedFolder
                     rPath = .ShowDialog()
                     If rPath = "" Then Return
-                    Dim z As New METALIBLib.MLReader
-                    z.OpenDirectory(rPath)
-                    z.CloseDirectory()
+                    Dim Reader As New METALIBLib.MLReader
+                    Reader.OpenDirectory(rPath)
+                    Reader.CloseDirectory()
 
                     For i = 0 To lstFolder.Items.Count - 1
                         If lstFolder.Items(i).Text = rPath Then
@@ -397,9 +397,9 @@ Partial Public Class Form1
                     rPath = .ShowDialog()
                     If rPath = "" Then Return
                     SelectedFolder = rPath
-                    Dim z As New METALIBLib.MLReader
-                    z.OpenDirectory(rPath)
-                    z.CloseDirectory()
+                    Dim Reader As New METALIBLib.MLReader
+                    Reader.OpenDirectory(rPath)
+                    Reader.CloseDirectory()
 
                     Dim frm As New frmOpen
                     frm.ShowDialog()
