@@ -220,7 +220,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Function UpdateData(ByVal Data As String, ByVal cSymbols As Integer) As String
+    Private Function UpdateData(ByVal Data As String, ByVal iSymbol As Integer) As String
         Dim Qt As New iLibParse.qParse
         Dim QR As iLibParse.Quotes()
         Dim xDate As Date
@@ -229,8 +229,8 @@ Partial Public Class Form1
         Dim Fld As New MLWriter              'Open Symbol
 
         QR = Qt.DownloadDailyQuotes(Data)
-        Fld.OpenDirectory(lstSymbols.Items(cSymbols).SubItems(5).Text)
-        Fld.OpenSecurityBySymbol(lstSymbols.Items(cSymbols).Text)
+        Fld.OpenDirectory(lstSymbols.Items(iSymbol).SubItems(5).Text)
+        Fld.OpenSecurityBySymbol(lstSymbols.Items(iSymbol).Text)
         For i = UBound(QR) To 1 Step -1
             xDate = CDate(Format(CDate(QR(i).iDate), "Short Date"))
             pDate = Format(xDate.Year, "0000") & Format(xDate.Month, "00") & Format(xDate.Day, "00")
@@ -242,8 +242,8 @@ Partial Public Class Form1
         Fld.CloseDirectory()               'Close directory
 
         Invoke(Sub()
-                   lstSymbols.Items(cSymbols).SubItems(4).Text = "OK"
-                   lstSymbols.Items(cSymbols).SubItems(3).Text = Format(CDate(QR(1).iDate), "Short Date")
+                   lstSymbols.Items(iSymbol).SubItems(4).Text = "OK"
+                   lstSymbols.Items(iSymbol).SubItems(3).Text = Format(CDate(QR(1).iDate), "Short Date")
                End Sub)
 
 
