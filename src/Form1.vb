@@ -232,7 +232,7 @@ Partial Public Class Form1
         Fld.OpenDirectory(lstSymbols.Items(iSymbol).SubItems(5).Text)
         Fld.OpenSecurityBySymbol(lstSymbols.Items(iSymbol).Text)
         For i = UBound(QR) To 1 Step -1
-            xDate = CDate(Format(CDate(QR(i).iDate), "Short Date"))
+            xDate = CDate(QR(i).iDate)
             pDate = Format(xDate.Year, "0000") & Format(xDate.Month, "00") & Format(xDate.Day, "00")
             Fld.AppendDataRec(CInt(pDate), 0, QR(i).iOpen, QR(i).iHigh, QR(i).iLow, QR(i).iClose, QR(i).iVolume, 0.0)
         Next
