@@ -115,7 +115,7 @@ Partial Public Class Form1
         Dim j As Integer
         Dim sDate As Date
         Dim lToDate As Date
-        Dim WebUrl As String 'Get URLs for Registration / Expiry
+        Dim WebUrl As String 'URL of the daily history, then of the last traded quote
         Dim pDate As String = ""
 
         For j = 0 To lstSymbols.Items.Count - 1
