@@ -208,7 +208,7 @@ Partial Public Class Form1
                 Fld.CloseDirectory()               'Close directory
 
                 Invoke(Sub()
-                           lstSymbols.Items(j).SubItems(3).Text = Format(DateSerial(nDate(2), nDate(0), nDate(1)), "Short Date")
+                           lstSymbols.Items(j).SubItems(3).Text = FormatDate(pDate)
                            lstSymbols.Items(j).SubItems(4).Text = "OK"
                        End Sub)
             Catch ex As Exception
